@@ -138,20 +138,20 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __link3 = Me.__BuildControl__control6()
         __parser.AddParsedSubObject(__link3)
         ' The page's static markup comes from one shared string resource, read in consecutive
-        ' slices: 0+349=349, 349+257=606, 606+10186=10792, then 10792+305=11097, 11097+288=11385,
-        ' 11385+278=11663, and 11663+742=12405. A slice whose length changes shifts every offset
+        ' slices: 0+65=65, 65+5=70, 70+2921=2991, then 2991+158=3149, 3149+140=3289,
+        ' 3289+91=3380, and 3380+148=3528. A slice whose length changes shifts every offset
         ' after it, so all later calls must change with it.
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 349, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 65, True))
         ' Stylesheets are added in this order. Where specificity is equal, a later sheet overrides
         ' an earlier one, so moving these links changes which rules apply.
         __link4 = Me.__BuildControl__control7()
         __parser.AddParsedSubObject(__link4)
         __link5 = Me.__BuildControl__control8()
         __parser.AddParsedSubObject(__link5)
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(349, 257, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(65, 5, True))
         __link6 = Me.__BuildControl__control9()
         __parser.AddParsedSubObject(__link6)
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(606, 10186, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(70, 2921, True))
         Return __ctrl
     End Function
 
@@ -615,9 +615,9 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            </span>" & vbCrLf & "                            </span>" & vbCrLf & vbCrLf & "                            <span id=""spnTotal"">Total" & vbCrLf & "                            <span>" & vbCrLf & "                                "))
         __total = Me.__BuildControlbtnTotal()
         __parser.AddParsedSubObject(__total)
-        ' The markup slice between the Total button and the Clear button starts at 10792, where
+        ' The markup slice between the Total button and the Clear button starts at 2991, where
         ' the head slices end.
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10792, 305, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2991, 158, True))
         __clear = Me.__BuildControlbtnClear()
         __parser.AddParsedSubObject(__clear)
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            </span>" & vbCrLf & vbCrLf & "                            <span class=""spnSearch"">" & vbCrLf & "                                <span>" & vbCrLf & "                                    "))
@@ -626,7 +626,7 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </span>" & vbCrLf & "                            </span>" & vbCrLf & vbCrLf & "                            <span>" & vbCrLf & "                                "))
         __view = Me.__BuildControlbtnView()
         __parser.AddParsedSubObject(__view)
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11097, 288, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3149, 140, True))
         __grid = Me.__BuildControlgrdMarking()
         __parser.AddParsedSubObject(__grid)
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            <div id=""divFooterTools"" class=""LGBorder LGShadow"">" & vbCrLf & "                                "))
@@ -635,7 +635,7 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                "))
         __close = Me.__BuildControlbtnClose()
         __parser.AddParsedSubObject(__close)
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11385, 278, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3289, 91, True))
         ' hdnAttrId is placed last inside the panel, so its value is re-rendered with each partial
         ' refresh.
         __attrId = Me.__BuildControlhdnAttrId()
@@ -652,7 +652,6 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         ' on its partial refresh.
         __ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf Me.__BuildControl__control11))
         __ctrl.ID = "UpdatePanel1"
-        CType(__ctrl, IAttributeAccessor).SetAttribute("style", "margin-left: 3px")
         Return __ctrl
     End Function
 
@@ -672,9 +671,9 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        <div>" & vbCrLf & "            "))
         __progress = Me.__BuildControldivLoadMessage()
         __parser.AddParsedSubObject(__progress)
-        ' A 742-character markup slice sits between the progress message and the panel. Its offset
+        ' A 148-character markup slice sits between the progress message and the panel. Its offset
         ' must follow on from the end of the previous slice.
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11663, 742, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3380, 148, True))
         __panel = Me.__BuildControlUpdatePanel1()
         __parser.AddParsedSubObject(__panel)
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & "        </div>" & vbCrLf & "    "))
