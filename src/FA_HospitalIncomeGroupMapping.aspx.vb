@@ -262,7 +262,7 @@ Partial Public Class FA_HospitalIncomeGroupMapping
         Dim last As Integer = 0
         For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(text, System.Text.RegularExpressions.Regex.Escape(filter), System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             sb.Append(HttpUtility.HtmlEncode(text.Substring(last, m.Index - last)))
-            sb.Append("<span style='color:red'>" & HttpUtility.HtmlEncode(filter) & "</span>")
+            sb.Append("<span style='color:red'>" & HttpUtility.HtmlEncode(m.Value) & "</span>")
             last = m.Index + m.Length
         Next
         sb.Append(HttpUtility.HtmlEncode(text.Substring(last)))

@@ -138,8 +138,8 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __link3 = Me.__BuildControl__control6()
         __parser.AddParsedSubObject(__link3)
         ' The page's static markup comes from one shared string resource, read in consecutive
-        ' slices: 0+65=65, 65+5=70, 70+2921=2991, then 2991+158=3149, 3149+140=3289,
-        ' 3289+91=3380, and 3380+148=3528. A slice whose length changes shifts every offset
+        ' slices: 0+65=65, 65+5=70, 70+2995=3065, then 3065+158=3223, 3223+140=3363,
+        ' 3363+91=3454, and 3454+148=3602. A slice whose length changes shifts every offset
         ' after it, so all later calls must change with it.
         __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 65, True))
         ' Stylesheets are added in this order. Where specificity is equal, a later sheet overrides
@@ -151,7 +151,7 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(65, 5, True))
         __link6 = Me.__BuildControl__control9()
         __parser.AddParsedSubObject(__link6)
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(70, 2921, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(70, 2995, True))
         Return __ctrl
     End Function
 
@@ -298,9 +298,9 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         Dim Container As IDataItemContainer
         Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
         Container = CType(target.BindingContainer, IDataItemContainer)
-        ' DataItemIndex counts from zero across the whole data source, not the current page. With
-        ' PageSize 15, the first row of page 2 shows 16.
-        target.SetDataBoundString(0, System.Convert.ToString(Container.DataItemIndex + 1, System.Globalization.CultureInfo.CurrentCulture))
+        ' Under Mono DataItemIndex counts from zero on each page, so the rows of the pages before
+        ' are added. With PageSize 15, the first row of page 2 shows 16.
+        target.SetDataBoundString(0, System.Convert.ToString(Me.grdMarking.PageIndex * Me.grdMarking.PageSize + Container.DataItemIndex + 1, System.Globalization.CultureInfo.CurrentCulture))
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCodeAttribute()> _
@@ -615,9 +615,9 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            </span>" & vbCrLf & "                            </span>" & vbCrLf & vbCrLf & "                            <span id=""spnTotal"">Total" & vbCrLf & "                            <span>" & vbCrLf & "                                "))
         __total = Me.__BuildControlbtnTotal()
         __parser.AddParsedSubObject(__total)
-        ' The markup slice between the Total button and the Clear button starts at 2991, where
+        ' The markup slice between the Total button and the Clear button starts at 3065, where
         ' the head slices end.
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2991, 158, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3065, 158, True))
         __clear = Me.__BuildControlbtnClear()
         __parser.AddParsedSubObject(__clear)
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            </span>" & vbCrLf & vbCrLf & "                            <span class=""spnSearch"">" & vbCrLf & "                                <span>" & vbCrLf & "                                    "))
@@ -626,7 +626,7 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </span>" & vbCrLf & "                            </span>" & vbCrLf & vbCrLf & "                            <span>" & vbCrLf & "                                "))
         __view = Me.__BuildControlbtnView()
         __parser.AddParsedSubObject(__view)
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3149, 140, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3223, 140, True))
         __grid = Me.__BuildControlgrdMarking()
         __parser.AddParsedSubObject(__grid)
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            <div id=""divFooterTools"" class=""LGBorder LGShadow"">" & vbCrLf & "                                "))
@@ -635,7 +635,7 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                "))
         __close = Me.__BuildControlbtnClose()
         __parser.AddParsedSubObject(__close)
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3289, 91, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3363, 91, True))
         ' hdnAttrId is placed last inside the panel, so its value is re-rendered with each partial
         ' refresh.
         __attrId = Me.__BuildControlhdnAttrId()
@@ -673,7 +673,7 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __parser.AddParsedSubObject(__progress)
         ' A 148-character markup slice sits between the progress message and the panel. Its offset
         ' must follow on from the end of the previous slice.
-        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3380, 148, True))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3454, 148, True))
         __panel = Me.__BuildControlUpdatePanel1()
         __parser.AddParsedSubObject(__panel)
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & "        </div>" & vbCrLf & "    "))
