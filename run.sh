@@ -20,7 +20,7 @@ SELECT 'CREATE ROLE cas LOGIN PASSWORD ''cas''' WHERE NOT EXISTS (SELECT FROM pg
 SELECT 'CREATE DATABASE cas OWNER cas' WHERE NOT EXISTS (SELECT FROM pg_database WHERE datname = 'cas')\gexec
 SQL
     for f in "$@"; do
-        PGPASSWORD=cas psql -q -h 127.0.0.1 -U cas -d cas -v ON_ERROR_STOP=1 -f "$f"
+        PGPASSWORD=cas PGOPTIONS='-c client_min_messages=warning' psql -q -h 127.0.0.1 -U cas -d cas -v ON_ERROR_STOP=1 -f "$f"
     done
 }
 
