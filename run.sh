@@ -2,7 +2,7 @@
 # ./run.sh start [PORT]  builds, starts PostgreSQL with the schema and the sample data of stubs/, and
 #                        serves the site on http://127.0.0.1:PORT (default 8080) until stopped.
 # ./run.sh test          builds, starts PostgreSQL with the schema, serves the site on port 8091
-#                        and runs the tests.
+#                        and runs the tests, which empty the page's tables first.
 # As root, with the packages that .ci/run installs.
 set -euo pipefail
 root=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
@@ -53,7 +53,8 @@ test)
     database src/App_Data/schema.sql
     serve 8091
     dotnet build tests/Tests.vbproj -nologo -v q
-    mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe tests/bin/Tests.dll
+    packages=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')
+    mono "$packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" tests/bin/Tests.dll
     ;;
 *)
     echo "usage: ./run.sh start [PORT] | ./run.sh test" >&2
