@@ -2,7 +2,7 @@
 # ./run.sh start [PORT]  builds, starts PostgreSQL with the schema and the sample data of stubs/, and
 #                        serves the site on http://127.0.0.1:PORT (default 8080) until stopped.
 # ./run.sh test          builds, starts PostgreSQL with the schema, serves the site on port 8091
-#                        and runs the tests, which empty the page's tables first.
+#                        and runs the tests, which empty the page's tables.
 # As root, with the packages that .ci/run installs.
 set -euo pipefail
 root=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)

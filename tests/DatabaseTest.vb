@@ -5,11 +5,20 @@ Imports Npgsql
 <Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Empties the page's tables before each test, so that each test sees only the rows it makes.
+''' Empties the page's tables before each test, so that each test sees only the rows it makes, and after it.
 ''' </summary>
 Public MustInherit Class DatabaseTest
+    Implements IDisposable
 
     Protected Sub New()
+        EmptyTables()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        EmptyTables()
+    End Sub
+
+    Private Shared Sub EmptyTables()
         Execute("DELETE FROM fa_hospital_income_group_map; DELETE FROM fa_income_group; DELETE FROM fa_account_master")
     End Sub
 
