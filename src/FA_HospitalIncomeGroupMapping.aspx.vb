@@ -149,6 +149,7 @@ Partial Public Class FA_HospitalIncomeGroupMapping
             objGenFunct.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name _
                                         & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl _
                                         , ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Error','There is an Error')", True)
         End Try
 
     End Sub
