@@ -213,7 +213,7 @@ Partial Public Class FA_HospitalIncomeGroupMapping
     <WebMethod()> _
     Public Shared Function LoadAjax(ByVal paramData As Dictionary(Of String, String)) As String
 
-        Dim _FsFunBLL As New Cylaza.Sysatro.CAS.Domain.FAInterfaceBLL
+        Dim oFAInterfaceBLL As New Cylaza.Sysatro.CAS.Domain.FAInterfaceBLL
         Dim objDT As New DataTable
         Dim sType As String
         Dim oRow As DataRow
@@ -229,7 +229,7 @@ Partial Public Class FA_HospitalIncomeGroupMapping
             sType = paramData("Type")
             Select Case sType
                 Case "Account"
-                    objDT = _FsFunBLL.GetAccountMaster(paramData("sFilter"))
+                    objDT = oFAInterfaceBLL.GetAccountMaster(paramData("sFilter"))
                     If objDT.Rows.Count > 0 Then
                         sReturnString.AppendLine("<Ul>")
                     End If
@@ -302,14 +302,14 @@ Partial Public Class FA_HospitalIncomeGroupMapping
 
     Public Sub FillMarkedStatus()
 
-        Dim objPendding As New DataTable
+        Dim objPending As New DataTable
         Dim objMarked As New DataTable
         Dim objTotal As New DataTable
         Try
 
-            objPendding = _FAInterfaceBLL.GetHospitalIncomeGroupMapping(Session("HoCode"), True, "", Nothing)
+            objPending = _FAInterfaceBLL.GetHospitalIncomeGroupMapping(Session("HoCode"), True, "", Nothing)
 
-            btnMarkPending.Value = objPendding.Rows.Count
+            btnMarkPending.Value = objPending.Rows.Count
 
             objMarked = _FAInterfaceBLL.GetHospitalIncomeGroupMapping(Session("HoCode"), False, "", Nothing)
             btnMarked.Value = objMarked.Rows.Count

@@ -290,11 +290,11 @@ Public Class fainterface_hospitalincomegroupmapping_aspx
         __ctrl.TemplateControl = Me
         __ctrl.SetStaticString(0, vbCrLf & "                                            ")
         __ctrl.SetStaticString(1, vbCrLf & "                                        ")
-        AddHandler __ctrl.DataBinding, AddressOf Me.__DataBind__control17
+        AddHandler __ctrl.DataBinding, AddressOf Me.__DataBinding__control17
         Return __ctrl
     End Function
 
-    Public Sub __DataBind__control17(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub __DataBinding__control17(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim Container As IDataItemContainer
         Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
         Container = CType(target.BindingContainer, IDataItemContainer)
