@@ -122,7 +122,6 @@ Partial Public Class FA_HospitalIncomeGroupMapping
             End With
 
 
-            resultData = New Object
             resultData = _FAInterfaceBLL.SaveHospitalIncomeGroupMapping(PMapList)
 
             If TypeOf (resultData) Is Boolean Then
@@ -214,11 +213,10 @@ Partial Public Class FA_HospitalIncomeGroupMapping
     Public Shared Function LoadAjax(ByVal paramData As Dictionary(Of String, String)) As String
 
         Dim oFAInterfaceBLL As New Cylaza.Sysatro.CAS.Domain.FAInterfaceBLL
-        Dim objDT As New DataTable
+        Dim objDT As DataTable
         Dim sType As String
         Dim oRow As DataRow
         Dim sReturnString As New StringBuilder
-        sReturnString.Append("")
         Try
             If Len(HttpContext.Current.Session("UserCode")) <= 0 Then
                 sReturnString.AppendLine("<Ul>")
@@ -276,7 +274,7 @@ Partial Public Class FA_HospitalIncomeGroupMapping
 
     Public Function FillRepeater(ByVal typ As Boolean, Optional ByVal all As String = "", Optional ByVal strKeywd As String = Nothing) As Boolean
         Try
-            Dim oRsData As New DataTable
+            Dim oRsData As DataTable
 
             oRsData = _FAInterfaceBLL.GetHospitalIncomeGroupMapping(Session("HoCode"), typ, all, strKeywd)
 
@@ -302,9 +300,9 @@ Partial Public Class FA_HospitalIncomeGroupMapping
 
     Public Sub FillMarkedStatus()
 
-        Dim objPending As New DataTable
-        Dim objMarked As New DataTable
-        Dim objTotal As New DataTable
+        Dim objPending As DataTable
+        Dim objMarked As DataTable
+        Dim objTotal As DataTable
         Try
 
             objPending = _FAInterfaceBLL.GetHospitalIncomeGroupMapping(Session("HoCode"), True, "", Nothing)
